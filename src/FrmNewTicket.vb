@@ -14,7 +14,7 @@ Public Class FrmNewTicket
     End Sub
 
     Private Sub CargarUsuarios(idSuc As Integer)
-        Dim dt As DataTable = Cls.get_FillByUsuarios(idSuc)
+        Dim dt As DataTable = Cls.FillByUsuarios(idSuc)
         ' Changing branch rebuilds the list, so earlier checks are lost.
         NyaCheckedListBox.Items.Clear()
         For Each row As DataRow In dt.Rows

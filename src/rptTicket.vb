@@ -16,7 +16,7 @@ Partial Public Class rptTicket
             If conComentarios = True Then
                 ' Names must match the crosstab's =comentario, =fechahora, =usuario and id_coment
                 ' grouping; one row per comment, oldest first.
-                Crosstab1.DataSource = (From tc In .lstTicketComent Select tc.id_coment, comentario = tc.texto, tc.fechahora, usuario = tc.Usuario.ch).OrderBy(Function(c) c.fechahora).ToList()
+                Crosstab1.DataSource = (From tc In .lstTicketComent Select tc.id_coment, comentario = tc.texto, tc.fechahora, usuario = tc.Usuario.usuario).OrderBy(Function(c) c.fechahora).ToList()
             Else
                 ' Label hidden too, leaving no empty heading.
                 lblComentarios.Visible = False

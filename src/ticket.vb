@@ -223,7 +223,7 @@ WHERE t.id_ticket IN (" & ids & ")
         Using cmd As New MySqlCommand
             cmd.CommandText = "SELECT " & CAMPOS & " FROM " & tabla & " " & prefijo & " WHERE " & String.Join(",", misColumnas(True).Select(Function(x) x & "=?" & x).ToArray())
             cmd.Connection = _Conexion
-            cmd.Parameters.AddWithValue("?id", id)
+            cmd.Parameters.AddWithValue("?id_ticket", id)
             Dim da As New MySqlDataAdapter(cmd)
             Dim dt As New DataTable
             da.Fill(dt)
