@@ -74,6 +74,25 @@ Public Class DestinatariosTest
     End Sub
 
     <Fact>
+    Public Sub J4_SiFallaUnDestinatarioNoQuedaElTicket()
+        Dim Frm = Abrir(Ana)
+        Dim Nuevo As New FrmNewTicket
+        Nuevo.Show()
+        Nuevo.TituloTextBox.Text = "Asunto"
+        Nuevo.TextoTextBox.Text = "Detalle"
+        Nuevo.NyaCheckedListBox.SetItemChecked(0, True)
+        Ejecutar("UPDATE usuario SET usuario='renombrado' WHERE usuario=?p0", Nuevo.NyaCheckedListBox.CheckedItems(0))
+        Dim Mensajes As New List(Of String)
+        AlMensaje(DialogResult.OK, Mensajes)
+        Nuevo.GuardarButton.PerformClick()
+        Assert.Single(Mensajes)
+        Assert.Equal(DialogResult.None, Nuevo.DialogResult)
+        Assert.Equal("0", Ejecutar("SELECT COUNT(*) FROM ticket").ToString)
+        Nuevo.Close()
+        Frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub J12_VerDestinatariosNumerados()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis, Juan})
         Dim Frm = Abrir(Ana)
