@@ -47,14 +47,19 @@ Public Class DestinatariosTest
         Next
     End Sub
 
+    ''' <summary>Fills a subject and a description and checks the first recipient.</summary>
+    Private Shared Sub Completar(Nuevo As FrmNewTicket)
+        Nuevo.TituloTextBox.Text = "Asunto"
+        Nuevo.TextoTextBox.Text = "Detalle"
+        Nuevo.NyaCheckedListBox.SetItemChecked(0, True)
+    End Sub
+
     <Fact>
     Public Sub J4_SinAsuntoDetalleODestinatarioNoGuarda()
         Dim Frm = Abrir(Ana)
         Dim Nuevo As New FrmNewTicket
         Nuevo.Show()
-        Nuevo.TituloTextBox.Text = "Asunto"
-        Nuevo.TextoTextBox.Text = "Detalle"
-        Nuevo.NyaCheckedListBox.SetItemChecked(0, True)
+        Completar(Nuevo)
         Dim Errores As New List(Of String)
         Dim Vaciar As Action() = {Sub() Nuevo.TituloTextBox.Text = "", Sub() Nuevo.TextoTextBox.Text = "", Sub() Nuevo.NyaCheckedListBox.SetItemChecked(0, False)}
         Dim Campos As Control() = {Nuevo.TituloTextBox, Nuevo.TextoTextBox, Nuevo.NyaCheckedListBox}
@@ -62,9 +67,7 @@ Public Class DestinatariosTest
             Vaciar(i)()
             Nuevo.GuardarButton.PerformClick()
             Errores.Add(Nuevo.ErrorProvider1.GetError(Campos(i)))
-            Nuevo.TituloTextBox.Text = "Asunto"
-            Nuevo.TextoTextBox.Text = "Detalle"
-            Nuevo.NyaCheckedListBox.SetItemChecked(0, True)
+            Completar(Nuevo)
         Next
         Assert.Equal({"Ingrese el asunto", "Ingrese el detalle", "Seleccione por lo menos 1 destinatario"}, Errores)
         Assert.Equal(DialogResult.None, Nuevo.DialogResult)
@@ -78,9 +81,7 @@ Public Class DestinatariosTest
         Dim Frm = Abrir(Ana)
         Dim Nuevo As New FrmNewTicket
         Nuevo.Show()
-        Nuevo.TituloTextBox.Text = "Asunto"
-        Nuevo.TextoTextBox.Text = "Detalle"
-        Nuevo.NyaCheckedListBox.SetItemChecked(0, True)
+        Completar(Nuevo)
         Ejecutar("UPDATE usuario SET usuario='renombrado' WHERE usuario=?p0", Nuevo.NyaCheckedListBox.CheckedItems(0))
         Dim Mensajes As New List(Of String)
         AlMensaje(DialogResult.OK, Mensajes)
