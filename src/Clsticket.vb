@@ -100,7 +100,8 @@ Public Class Clsticket
 
         Using Comm As New MySql.Data.MySqlClient.MySqlCommand
             With Comm
-                .CommandText = "SELECT id_ticket,titulo,fechahora,texto,estado,id_usuario,readonly FROM ticket"
+                .CommandText = "SELECT id_ticket,titulo,fechahora,texto,estado,id_usuario,readonly FROM ticket WHERE id_ticket = ?id_ticket"
+                .Parameters.AddWithValue("?id_ticket", _id_ticket)
                 .Connection = _Conexion
                 Dim Da As New MySql.Data.MySqlClient.MySqlDataAdapter(Comm)
                 Dim Dt As New DataTable
@@ -199,7 +200,7 @@ Public Class Clsticket
 
                 Prm = .Parameters.Add("?titulo", MySql.Data.MySqlClient.MySqlDbType.VarString, 100)
                 Prm.Value = CType(Me.titulo, String)
-                Prm = .Parameters.Add("?fechahora", MySql.Data.MySqlClient.MySqlDbType.Date)
+                Prm = .Parameters.Add("?fechahora", MySql.Data.MySqlClient.MySqlDbType.DateTime)
                 Prm.Value = CType(Me.fechahora, Date)
                 Prm = .Parameters.Add("?texto", MySql.Data.MySqlClient.MySqlDbType.Text)
                 Prm.Value = Me.texto

@@ -80,7 +80,7 @@ Public Class FrmNewDest
     End Sub
 
 
-    Private Sub NyaCheckedListBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NyaCheckedListBox.SelectedIndexChanged
+    Private Sub NyaCheckedListBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NyaCheckedListBox.SelectedIndexChanged, NyaCheckedListBox.MouseUp, NyaCheckedListBox.KeyUp
         VerificarEstadoChk()
     End Sub
     Private Sub VerificarEstadoChk()

@@ -35,7 +35,11 @@ Public Class FrmTickets
                 DescripcionTextBox.Text = TicketDataGridView.CurrentRow.Cells(textoDataGridView.Name).Value
                 ' The list is rebuilt from scratch on every call, including the direct calls after
                 ' add, edit and delete, so clearing first keeps old boxes from stacking under the
-                ' new ones.
+                ' new ones. The old ones are disposed, which frees their windows and handlers.
+                For Each Ctrl As Control In ComentPanel.Controls.Cast(Of Control).ToList()
+                    ToolTip1.SetToolTip(Ctrl, Nothing)
+                    Ctrl.Dispose()
+                Next
                 ComentPanel.Controls.Clear()        'Borra todos los comentarios del panel
                 Dim LastPosY As Integer = 0
                 Dim SwitchColor As Color = Color.PaleGoldenrod
@@ -162,6 +166,7 @@ Public Class FrmTickets
     End Sub
 
     Private Sub NuevoComentarioToolStripButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NuevoComentarioToolStripButton.Click
+        If TicketDataGridView.CurrentRow Is Nothing Then Exit Sub ' no hay ticket para comentar
         Dim frmDlg As New DlgComentario
 
         frmDlg.Owner = Me
@@ -181,6 +186,7 @@ Public Class FrmTickets
     End Sub
 
     Private Sub FinalizarToolStripButton_Click(sender As Object, e As EventArgs) Handles FinalizarToolStripButton.Click
+        If TicketDataGridView.CurrentRow Is Nothing Then Exit Sub ' no hay ticket para cerrar
         Dim frmDlg As New DlgComentario
         frmDlg.Text = "Motivo cerrado"
         frmDlg.Owner = Me

@@ -105,7 +105,7 @@ Partial Class rptTicket
         TableGroup3.Name = "Group1"
         TableGroup3.ReportItem = Me.TextBox5
         TableGroup2.ChildGroups.Add(TableGroup3)
-        TableGroup2.Groupings.AddRange(New Telerik.Reporting.Grouping() {New Telerik.Reporting.Grouping("id_coment")})
+        TableGroup2.Groupings.AddRange(New Telerik.Reporting.Grouping() {New Telerik.Reporting.Grouping("=id_coment")})
         TableGroup2.Name = "RowGroup"
         TableGroup2.ReportItem = Me.TextBox8
         Me.Crosstab1.RowGroups.Add(TableGroup2)

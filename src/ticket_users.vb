@@ -159,9 +159,11 @@ Public Class ticket_users
 
     Public Sub FillBynombre_clase(ByVal id As Integer, ByRef _Conexion As MySqlConnection)
         Using cmd As New MySqlCommand
-            cmd.CommandText = "SELECT " & CAMPOS & " FROM " & tabla & " " & prefijo & " WHERE " & String.Join(",", misColumnas(True).Select(Function(x) x & "=?" & x).ToArray())
+            cmd.CommandText = "SELECT " & CAMPOS & " FROM " & tabla & " " & prefijo & " WHERE " & String.Join(" AND ", misColumnas(True).Select(Function(x) x & "=?" & x).ToArray())
             cmd.Connection = _Conexion
-            cmd.Parameters.AddWithValue("?id", id)
+            ' The key is the pair: id is the ticket, and the user is this object's id_usuario.
+            cmd.Parameters.AddWithValue("?id_ticket", id)
+            cmd.Parameters.AddWithValue("?id_usuario", id_usuario)
             Dim da As New MySqlDataAdapter(cmd)
             Dim dt As New DataTable
             da.Fill(dt)

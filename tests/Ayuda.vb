@@ -91,9 +91,9 @@ Public Module Ayuda
 
     ''' <summary>
     ''' Runs Accion on the first visible window that matches, once the caller's next modal loop
-    ''' shows it.
+    ''' shows it. Disposing the returned timer stops waiting.
     ''' </summary>
-    Public Sub Cuando(Of T As Form)(Accion As Action(Of T), Optional Condicion As Func(Of Form, Boolean) = Nothing)
+    Public Function Cuando(Of T As Form)(Accion As Action(Of T), Optional Condicion As Func(Of Form, Boolean) = Nothing) As Timer
         Dim Reloj As New Timer With {.Interval = 50}
         AddHandler Reloj.Tick, Sub()
                                    Dim Frm = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible AndAlso (Condicion Is Nothing OrElse Condicion(f)))
@@ -102,7 +102,8 @@ Public Module Ayuda
                                    Accion(Frm)
                                End Sub
         Reloj.Start()
-    End Sub
+        Return Reloj
+    End Function
 
     ''' <summary>
     ''' Answers the next message box with the button of Respuesta; its text is added to Textos.

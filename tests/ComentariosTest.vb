@@ -61,6 +61,17 @@ Public Class ComentariosTest
         Assert.Equal({"Debe ingresar un comentario"}, Mensajes)
         Assert.Equal("1", Ejecutar("SELECT COUNT(*) FROM ticket_coment").ToString)
         Frm.Close()
+
+        Frm = Abrir(Pedro)
+        Dim Reloj = Cuando(Of DlgComentario)(Sub(Dlg)
+                                                 Dlg.ComentarioTextBox.Text = "Sin ticket"
+                                                 Dlg.OK_Button.PerformClick()
+                                             End Sub)
+        Frm.NuevoComentarioToolStripButton.PerformClick()
+        Frm.FinalizarToolStripButton.PerformClick()
+        Reloj.Dispose()
+        Assert.Equal("1", Ejecutar("SELECT COUNT(*) FROM ticket_coment").ToString)
+        Frm.Close()
     End Sub
 
     <Fact>
@@ -71,6 +82,7 @@ Public Class ComentariosTest
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)
 
+        Dim Vieja = Caja(Frm, IdComent)
         Dim Mostrado As String = Nothing
         Cuando(Of DlgComentario)(Sub(Dlg)
                                      Mostrado = Dlg.ComentarioTextBox.Text
@@ -81,6 +93,7 @@ Public Class ComentariosTest
         Assert.Equal("Texto viejo", Mostrado)
         Assert.Equal({"Texto nuevo|1|1"}, Columna("SELECT CONCAT(texto, '|', id_usuario, '|', fechahora > '2020-01-01') FROM ticket_coment"))
         Assert.EndsWith("Texto nuevo", Caja(Frm, IdComent).Text)
+        Assert.True(Vieja.IsDisposed)
         Frm.Close()
     End Sub
 

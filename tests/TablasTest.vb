@@ -62,4 +62,18 @@ Public Class TablasTest
         Assert.Equal("ana, juan", Lista.Single(Function(t) t.id_ticket = Id2).vUsuariosNombresSeparadoPorComa)
     End Sub
 
+    <Fact>
+    Public Sub J17_LeerPorClaveYGuardarLaHoraDelTicket()
+        NuevoTicket("Red", "Sin internet", Ana, {Luis})
+        Dim Id = NuevoTicket("Toner", "Falta toner", Luis, {Ana, Juan})
+        Dim T As New Clsticket With {.id_ticket = Id, .titulo = "Toner", .texto = "Falta toner", .id_usuario = Luis, .fechahora = New Date(2026, 12, 15, 10, 30, 0)}
+        Assert.Equal({"Toner"}, T.Leer(Id, ClsLogicaTicket.getConn).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("titulo"))))
+        T.Update(ClsLogicaTicket.getConn)
+        Assert.Equal("2026-12-15 10:30:00", Ejecutar("SELECT DATE_FORMAT(fechahora, '%Y-%m-%d %H:%i:%s') FROM ticket WHERE id_ticket=?p0", Id))
+
+        Dim Destinatario As New ticket_users With {.id_usuario = Juan}
+        Destinatario.FillBynombre_clase(Id, ClsLogicaTicket.getConn)
+        Assert.Equal({Id, Juan}, {Destinatario.id_ticket, Destinatario.id_usuario})
+    End Sub
+
 End Class
