@@ -13,6 +13,14 @@ Public Class ComentariosTest
         Return CType(Frm.ComentPanel.Controls(Nombre & IdComent), Button)
     End Function
 
+    ''' <summary>Types Texto into the next comment dialog and accepts it.</summary>
+    Private Shared Function Escribir(Texto As String) As Timer
+        Return Cuando(Of DlgComentario)(Sub(Dlg)
+                                            Dlg.ComentarioTextBox.Text = Texto
+                                            Dlg.OK_Button.PerformClick()
+                                        End Sub)
+    End Function
+
     <Fact>
     Public Sub J3_SeleccionarMuestraDescripcionComentariosYPermisos()
         Dim Id = NuevoTicket("Solo luis", "Cambiar el toner", Luis, {Ana, Juan}, SoloLectura:=True)
@@ -43,10 +51,7 @@ Public Class ComentariosTest
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)
 
-        Cuando(Of DlgComentario)(Sub(Dlg)
-                                     Dlg.ComentarioTextBox.Text = "Reinicie el router"
-                                     Dlg.OK_Button.PerformClick()
-                                 End Sub)
+        Escribir("Reinicie el router")
         Frm.NuevoComentarioToolStripButton.PerformClick()
         Assert.Equal({"Reinicie el router"}, Columna("SELECT texto FROM ticket_coment WHERE id_ticket=?p0 AND id_usuario=?p1", Id, Ana))
         Assert.Contains(Frm.ComentPanel.Controls.OfType(Of TextBox), Function(t) t.Text.EndsWith("Reinicie el router"))
@@ -63,10 +68,7 @@ Public Class ComentariosTest
         Frm.Close()
 
         Frm = Abrir(Pedro)
-        Dim Reloj = Cuando(Of DlgComentario)(Sub(Dlg)
-                                                 Dlg.ComentarioTextBox.Text = "Sin ticket"
-                                                 Dlg.OK_Button.PerformClick()
-                                             End Sub)
+        Dim Reloj = Escribir("Sin ticket")
         Frm.NuevoComentarioToolStripButton.PerformClick()
         Frm.FinalizarToolStripButton.PerformClick()
         Reloj.Dispose()
@@ -122,10 +124,7 @@ Public Class ComentariosTest
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)
 
-        Cuando(Of DlgComentario)(Sub(Dlg)
-                                     Dlg.ComentarioTextBox.Text = "Resuelto"
-                                     Dlg.OK_Button.PerformClick()
-                                 End Sub)
+        Escribir("Resuelto")
         Frm.FinalizarToolStripButton.PerformClick()
         Assert.Equal({"Resuelto"}, Columna("SELECT texto FROM ticket_coment WHERE id_ticket=?p0", Id))
         Assert.Equal("C", Ejecutar("SELECT estado FROM ticket WHERE id_ticket=?p0", Id))
