@@ -89,7 +89,7 @@ Public Class ClsLogicaTicket
             Return com.LastInsertedId
         End With
     End Function
-    Public Sub updateCommentario(ByVal IdComentario As Integer, ByVal Texto As String, ByVal idUsuario As Integer)
+    Public Sub updateComentario(ByVal IdComentario As Integer, ByVal Texto As String, ByVal idUsuario As Integer)
         Dim com As New MySqlCommand
         With com
             .Connection = getConn
@@ -106,7 +106,7 @@ Public Class ClsLogicaTicket
             .ExecuteNonQuery()
         End With
     End Sub
-    Public Sub deleteCommentario(ByVal IdComentario As Integer)
+    Public Sub deleteComentario(ByVal IdComentario As Integer)
         Dim com As New MySqlCommand
         With com
             .Connection = getConn

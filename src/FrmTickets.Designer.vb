@@ -56,7 +56,7 @@ Partial Class FrmTickets
         Me.ComentPanel = New System.Windows.Forms.Panel()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.CerrarButton = New System.Windows.Forms.Button()
         Me.btnImprimirTicketsSeleccionadosNuevoReporte = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnImprimirTicketsConComentarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnImprimirTicketsSinComentarios = New System.Windows.Forms.ToolStripMenuItem()
@@ -378,16 +378,16 @@ Partial Class FrmTickets
         Me.Panel2.Size = New System.Drawing.Size(1031, 31)
         Me.Panel2.TabIndex = 15
         '
-        'Button1
+        'CerrarButton
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(936, 640)
-        Me.Button1.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(100, 28)
-        Me.Button1.TabIndex = 11
-        Me.Button1.Text = "Cerrar"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.CerrarButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CerrarButton.Location = New System.Drawing.Point(936, 640)
+        Me.CerrarButton.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.CerrarButton.Name = "CerrarButton"
+        Me.CerrarButton.Size = New System.Drawing.Size(100, 28)
+        Me.CerrarButton.TabIndex = 11
+        Me.CerrarButton.Text = "Cerrar"
+        Me.CerrarButton.UseVisualStyleBackColor = True
         '
         'btnImprimirTicketsSeleccionadosNuevoReporte
         '
@@ -414,7 +414,7 @@ Partial Class FrmTickets
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1052, 683)
         Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.CerrarButton)
         Me.KeyPreview = True
         Me.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.MinimumSize = New System.Drawing.Size(1067, 719)
@@ -453,7 +453,7 @@ Partial Class FrmTickets
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents GroupBox3 As GroupBox
     Friend WithEvents GroupBox2 As GroupBox
-    Friend WithEvents Button1 As Button
+    Friend WithEvents CerrarButton As Button
     Friend WithEvents VerToolStripButton As ToolStripButton
     Friend WithEvents FillByTextoToolStrip As ToolStrip
     Friend WithEvents FillByTextoToolStripButton As ToolStripButton

@@ -118,7 +118,7 @@ Public Class FrmTickets
     Private Sub CtrlDeleteBoton_Click(sender As Object, e As EventArgs)
         If MessageBox.Show("¿Esta seguro que desea borrar el comentario?", "SEGURO", MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then
             Try
-                cls.deleteCommentario(sender.tag)
+                cls.deleteComentario(sender.tag)
                 ' Calling the selection handler directly reloads the comments of the current row.
                 ' The sender passed in is never read there.
                 TicketDataGridView_SelectionChanged(sender, e)
@@ -134,7 +134,7 @@ Public Class FrmTickets
         frmDlg.ComentarioTextBox.Text = cls.FillByComentario(sender.tag)
         If frmDlg.ShowDialog = DialogResult.OK Then
             Try
-                cls.updateCommentario(sender.tag,
+                cls.updateComentario(sender.tag,
                                       frmDlg.Comentario,
                                       My.Settings.idUserActual)
                 TicketDataGridView_SelectionChanged(sender, e) ' actualizo los comentarios 
@@ -238,7 +238,7 @@ Public Class FrmTickets
         My.Settings.Item("taltavelConnectionString") = conn.ConnectionString
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub CerrarButton_Click(sender As Object, e As EventArgs) Handles CerrarButton.Click
         Me.Close()
     End Sub
     Private Sub CloseOpenCtrl(Que As Boolean)

@@ -5,7 +5,7 @@ Imports MySql.Data.MySqlClient
 ''' They are read from the database the first time they are accessed.
 ''' </summary>
 Public Class ticket
-    Private _id_tichet As Integer
+    Private _id_ticket As Integer
     Private _titulo As String
     Private _fechahora As Date
     Private _texto As String
@@ -57,10 +57,10 @@ WHERE t.id_ticket IN (" & ids & ")
 
     Public Property id_ticket As Integer
         Get
-            Return _id_tichet
+            Return _id_ticket
         End Get
         Set(ByVal value As Integer)
-            _id_tichet = value
+            _id_ticket = value
         End Set
     End Property
 

@@ -157,7 +157,7 @@ Public Class ticket_users
         dbTABLAS.CargarFila(O, tabla, Fila)
     End Sub
 
-    Public Sub FillBynombre_clase(ByVal id As Integer, ByRef _Conexion As MySqlConnection)
+    Public Sub FillByticket_users(ByVal id As Integer, ByRef _Conexion As MySqlConnection)
         Using cmd As New MySqlCommand
             cmd.CommandText = "SELECT " & CAMPOS & " FROM " & tabla & " " & prefijo & " WHERE " & String.Join(" AND ", misColumnas(True).Select(Function(x) x & "=?" & x).ToArray())
             cmd.Connection = _Conexion

@@ -20,7 +20,7 @@ Public Class ListaTest
         Dim Colores = Frm.TicketDataGridView.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(Frm.tituloDataGridView.Name).Value), Function(r) r.DefaultCellStyle.BackColor)
         Assert.Equal(Color.LightGreen, Colores("Escrito por ana"))
         Assert.NotEqual(Color.LightGreen, Colores("Recibido por ana"))
-        Frm.Button1.PerformClick()
+        Frm.CerrarButton.PerformClick()
         Assert.True(Frm.IsDisposed)
     End Sub
 

@@ -72,7 +72,7 @@ Public Class TablasTest
         Assert.Equal("2026-12-15 10:30:00", Ejecutar("SELECT DATE_FORMAT(fechahora, '%Y-%m-%d %H:%i:%s') FROM ticket WHERE id_ticket=?p0", Id))
 
         Dim Destinatario As New ticket_users With {.id_usuario = Juan}
-        Destinatario.FillBynombre_clase(Id, ClsLogicaTicket.getConn)
+        Destinatario.FillByticket_users(Id, ClsLogicaTicket.getConn)
         Assert.Equal({Id, Juan}, {Destinatario.id_ticket, Destinatario.id_usuario})
     End Sub
 
