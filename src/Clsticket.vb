@@ -85,15 +85,15 @@ Public Class Clsticket
 
     Public Sub New()
         ' Inicializar Variables
-        Me.id_ticket = CInt(0)
-        Me.titulo = CStr("")
+        Me.id_ticket = 0
+        Me.titulo = ""
         ' Starting value until a row is loaded; Insert never sends it because the server sets
         ' fechahora with NOW().
         Me.fechahora = CDate("1900-01-01 00:00:00")
-        Me.texto = CObj("")
-        Me.estado = CStr("N")
-        Me.id_usuario = CInt(0)
-        Me.sololectura = CBool(False)
+        Me.texto = ""
+        Me.estado = "N"
+        Me.id_usuario = 0
+        Me.sololectura = False
     End Sub
 
     Public Function Leer(ByVal _id_ticket As Integer, ByRef _Conexion As MySql.Data.MySqlClient.MySqlConnection) As DataTable
@@ -136,15 +136,15 @@ Public Class Clsticket
                 ' fechahora comes from the server clock, so the property value is ignored here.
                 .CommandText = "INSERT INTO ticket (titulo,fechahora,texto,estado,id_usuario,readonly) VALUES (?titulo,NOW(),?texto,?estado,?id_usuario,?readonly)"
                 Prm = .Parameters.Add("?titulo", MySql.Data.MySqlClient.MySqlDbType.VarString, 100)
-                Prm.Value = CType(Me.titulo, String)
+                Prm.Value = Me.titulo
                 Prm = .Parameters.Add("?texto", MySql.Data.MySqlClient.MySqlDbType.Text)
                 Prm.Value = Me.texto
                 Prm = .Parameters.Add("?estado", MySql.Data.MySqlClient.MySqlDbType.VarString, 1)
-                Prm.Value = CType(Me.estado, String)
+                Prm.Value = Me.estado
                 Prm = .Parameters.Add("?id_usuario", MySql.Data.MySqlClient.MySqlDbType.Int24, 5)
-                Prm.Value = CType(Me.id_usuario, Integer)
+                Prm.Value = Me.id_usuario
                 Prm = .Parameters.Add("?readonly", MySql.Data.MySqlClient.MySqlDbType.Bit, 1)
-                Prm.Value = CType(Me.sololectura, Boolean)
+                Prm.Value = Me.sololectura
                 .ExecuteNonQuery()
             End With
 
@@ -196,20 +196,20 @@ Public Class Clsticket
                                " WHERE  id_ticket = ?id_ticket "
 
                 Prm = .Parameters.Add("?id_ticket", MySql.Data.MySqlClient.MySqlDbType.Int32, 10)
-                Prm.Value = CType(Me.id_ticket, Int32)
+                Prm.Value = Me.id_ticket
 
                 Prm = .Parameters.Add("?titulo", MySql.Data.MySqlClient.MySqlDbType.VarString, 100)
-                Prm.Value = CType(Me.titulo, String)
+                Prm.Value = Me.titulo
                 Prm = .Parameters.Add("?fechahora", MySql.Data.MySqlClient.MySqlDbType.DateTime)
-                Prm.Value = CType(Me.fechahora, Date)
+                Prm.Value = Me.fechahora
                 Prm = .Parameters.Add("?texto", MySql.Data.MySqlClient.MySqlDbType.Text)
                 Prm.Value = Me.texto
                 Prm = .Parameters.Add("?estado", MySql.Data.MySqlClient.MySqlDbType.VarString, 1)
-                Prm.Value = CType(Me.estado, String)
+                Prm.Value = Me.estado
                 Prm = .Parameters.Add("?id_usuario", MySql.Data.MySqlClient.MySqlDbType.Int24, 5)
-                Prm.Value = CType(Me.id_usuario, Integer)
+                Prm.Value = Me.id_usuario
                 Prm = .Parameters.Add("?readonly", MySql.Data.MySqlClient.MySqlDbType.Bit, 1)
-                Prm.Value = CType(Me.sololectura, Boolean)
+                Prm.Value = Me.sololectura
 
                 .ExecuteNonQuery()
             End With

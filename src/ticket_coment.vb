@@ -271,7 +271,7 @@ Public Class ticket_coment
     Dim MiId = dbTABLAS.InsertUpdate(Me, tabla, _Conexion, _tran)
     ' Only a positive result replaces id_coment; otherwise the current value is returned
     ' unchanged.
-    If MiId > 0 Then id_coment = CInt(MiId)
+    If MiId > 0 Then id_coment = MiId
     Return id_coment
   End Function
 
