@@ -117,7 +117,7 @@ Public Class Clsticket
     ''' </summary>
     Public Function Insert(ByRef _Conexion As MySql.Data.MySqlClient.MySqlConnection, Optional ByRef _tran As MySql.Data.MySqlClient.MySqlTransaction = Nothing) As Integer
         Dim Comm As New MySql.Data.MySqlClient.MySqlCommand
-        Dim Prm As New MySql.Data.MySqlClient.MySqlParameter
+        Dim Prm As MySql.Data.MySqlClient.MySqlParameter
 
         If _Conexion.State <> ConnectionState.Open Then
             _Conexion.Open()
@@ -169,7 +169,7 @@ Public Class Clsticket
     ''' </summary>
     Public Function Update(ByRef _Conexion As MySql.Data.MySqlClient.MySqlConnection, Optional ByRef _tran As MySql.Data.MySqlClient.MySqlTransaction = Nothing) As Boolean
         Dim Comm As New MySql.Data.MySqlClient.MySqlCommand
-        Dim Prm As New MySql.Data.MySqlClient.MySqlParameter
+        Dim Prm As MySql.Data.MySqlClient.MySqlParameter
         If _Conexion.State <> ConnectionState.Open Then
             _Conexion.Open()
         End If

@@ -295,9 +295,8 @@ Public Class FrmTickets
 
     Private Sub VerDestinatariosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerDestinatariosToolStripMenuItem.Click
         If TicketDataGridView.SelectedRows.Count > 0 Then
-            Dim dt As New DataTable
             Dim msg As String = ""
-            dt = cls.FillByDestinatarios(TicketDataGridView.CurrentRow.Cells(id_ticketDataGridView.Name).Value)
+            Dim dt As DataTable = cls.FillByDestinatarios(TicketDataGridView.CurrentRow.Cells(id_ticketDataGridView.Name).Value)
             Dim x As Integer
             For Each dr As DataRow In dt.Rows
                 ' Recipients are numbered from 1. The tooltip stays up for 4000 ms.

@@ -155,7 +155,7 @@ Public Class dbTABLAS
     ''' never closed here.
     ''' </summary>
     Public Shared Function Insert(Obj As Object, tabla As String, ByRef _Conexion As MySqlConnection, Optional ByRef _tran As MySqlTransaction = Nothing) As Integer
-        Dim Parametros As New MySqlParameter
+        Dim Parametros As MySqlParameter
         Dim _t As MySqlTransaction
         Dim cmd As New MySqlCommand
         Using cmd
@@ -207,7 +207,7 @@ Public Class dbTABLAS
 
     Public Shared Function Update(Obj As Object, tabla As String, ByRef _Conexion As MySqlConnection, Optional ByRef _tran As MySqlTransaction = Nothing) As Boolean
         Dim _t As MySqlTransaction
-        Dim Parametros As New MySqlParameter
+        Dim Parametros As MySqlParameter
         Dim cmd As New MySqlCommand
         Using cmd
 
@@ -255,7 +255,7 @@ Public Class dbTABLAS
 
     Public Shared Function InsertUpdate(Obj As Object, tabla As String, ByRef _Conexion As MySqlConnection, Optional ByRef _tran As MySqlTransaction = Nothing) As Integer
         Dim _t As MySqlTransaction
-        Dim Parametros As New MySqlParameter
+        Dim Parametros As MySqlParameter
         Dim cmd As New MySqlCommand
         Using cmd
 
@@ -306,7 +306,7 @@ Public Class dbTABLAS
 
     Public Shared Function Delete(Obj As Object, tabla As String, ByRef _Conexion As MySqlConnection, Optional ByRef _tran As MySqlTransaction = Nothing) As Boolean
         Dim _t As MySqlTransaction
-        Dim Parametros As New MySqlParameter
+        Dim Parametros As MySqlParameter
         Using cmd As New MySqlCommand
             If _Conexion.State = ConnectionState.Closed Then _Conexion.Open()
             If _tran Is Nothing Then

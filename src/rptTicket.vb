@@ -2,7 +2,6 @@ Imports Telerik.Reporting
 Imports Telerik.Reporting.Drawing
 
 Partial Public Class rptTicket
-    Dim consulta = Nothing
 
     Public Sub New()
         InitializeComponent()

@@ -39,8 +39,7 @@ Public Class ticket
     Public Shared Function FillListIds(lstTicketIds As List(Of Int32), ByRef _Conexion As MySqlConnection) As List(Of ticket)
         Using cmd As New MySqlCommand
             Dim Lista As New List(Of ticket)
-            Dim ids$ = ""
-            ids = String.Join(",", lstTicketIds)
+            Dim ids As String = String.Join(",", lstTicketIds)
             cmd.CommandText = "
 SELECT " & CAMPOS & "
 FROM ticket t 
