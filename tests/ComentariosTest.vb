@@ -1,4 +1,4 @@
-''' <summary>A ticket's description and comments, and closing it (J3, J5 to J8).</summary>
+''' <summary>A ticket's description and comments, and closing it.</summary>
 Public Class ComentariosTest
 
     Public Sub New()
@@ -22,7 +22,7 @@ Public Class ComentariosTest
     End Function
 
     <Fact>
-    Public Sub J3_SeleccionarMuestraDescripcionComentariosYPermisos()
+    Public Sub SeleccionarMuestraDescripcionComentariosYPermisos()
         Dim Id = NuevoTicket("Solo luis", "Cambiar el toner", Luis, {Ana, Juan}, SoloLectura:=True)
         Dim DeAna = NuevoComentario(Id, "Lo pido hoy", Ana)
         Dim DeJuan = NuevoComentario(Id, "Yo tengo uno", Juan)
@@ -46,7 +46,7 @@ Public Class ComentariosTest
     End Sub
 
     <Fact>
-    Public Sub J5_NuevoComentarioYElVacioSeRechaza()
+    Public Sub NuevoComentarioYElVacioSeRechaza()
         Dim Id = NuevoTicket("Red", "Sin internet", Luis, {Ana})
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)
@@ -77,7 +77,7 @@ Public Class ComentariosTest
     End Sub
 
     <Fact>
-    Public Sub J6_EditarReemplazaTextoAutorYHora()
+    Public Sub EditarReemplazaTextoAutorYHora()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis})
         Dim IdComent = NuevoComentario(Id, "Texto viejo", Luis)
         Ejecutar("UPDATE ticket_coment SET fechahora='2020-01-01' WHERE id_coment=?p0", IdComent)
@@ -100,7 +100,7 @@ Public Class ComentariosTest
     End Sub
 
     <Fact>
-    Public Sub J7_BorrarSoloTrasSi()
+    Public Sub BorrarSoloTrasSi()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis})
         Dim IdComent = NuevoComentario(Id, "Borrame", Luis)
         Dim Frm = Abrir(Ana)
@@ -118,7 +118,7 @@ Public Class ComentariosTest
     End Sub
 
     <Fact>
-    Public Sub J8_FinalizarGuardaElMotivoYCierra()
+    Public Sub FinalizarGuardaElMotivoYCierra()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis})
         NuevoTicket("Otro", "sigue abierto", Ana, {Luis})
         Dim Frm = Abrir(Ana)

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>A new ticket and its recipients (J4, J12, J13).</summary>
+''' <summary>A new ticket and its recipients.</summary>
 Public Class DestinatariosTest
 
     Public Sub New()
@@ -16,7 +16,7 @@ Public Class DestinatariosTest
     End Function
 
     <Fact>
-    Public Sub J4_NuevoTicketConDosDestinatarios()
+    Public Sub NuevoTicketConDosDestinatarios()
         Dim Frm = Abrir(Ana)
         Dim Todas As String() = Nothing, DeNorte As String() = Nothing
         Dim Mensajes As New List(Of String)
@@ -55,7 +55,7 @@ Public Class DestinatariosTest
     End Sub
 
     <Fact>
-    Public Sub J4_SinAsuntoDetalleODestinatarioNoGuarda()
+    Public Sub SinAsuntoDetalleODestinatarioNoGuarda()
         Dim Frm = Abrir(Ana)
         Dim Nuevo As New FrmNewTicket
         Nuevo.Show()
@@ -77,7 +77,7 @@ Public Class DestinatariosTest
     End Sub
 
     <Fact>
-    Public Sub J4_SiFallaUnDestinatarioNoQuedaElTicket()
+    Public Sub SiFallaUnDestinatarioNoQuedaElTicket()
         Dim Frm = Abrir(Ana)
         Dim Nuevo As New FrmNewTicket
         Nuevo.Show()
@@ -94,7 +94,7 @@ Public Class DestinatariosTest
     End Sub
 
     <Fact>
-    Public Sub J12_VerDestinatariosNumerados()
+    Public Sub VerDestinatariosNumerados()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis, Juan})
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)
@@ -106,7 +106,7 @@ Public Class DestinatariosTest
     End Sub
 
     <Fact>
-    Public Sub J13_ModificarDestinatariosDeUnaSucursal()
+    Public Sub ModificarDestinatariosDeUnaSucursal()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis, Juan})
         Dim Frm = Abrir(Ana)
         Seleccionar(Frm, Id)

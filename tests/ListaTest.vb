@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 
-''' <summary>The open list, its views and its search (J1, J2, J9 to J11).</summary>
+''' <summary>The open list, its views and its search.</summary>
 Public Class ListaTest
 
     Public Sub New()
@@ -8,7 +8,7 @@ Public Class ListaTest
     End Sub
 
     <Fact>
-    Public Sub J1_ListaLosAbiertosDelUsuarioYCerrarCierra()
+    Public Sub ListaLosAbiertosDelUsuarioYCerrarCierra()
         NuevoTicket("Escrito por ana", "a luis", Ana, {Luis})
         NuevoTicket("Recibido por ana", "de luis", Luis, {Ana})
         NuevoTicket("Ajeno", "de juan a pedro", Juan, {Pedro})
@@ -25,7 +25,7 @@ Public Class ListaTest
     End Sub
 
     <Fact>
-    Public Sub J2_UnProgramaLaAbreConSuConexion()
+    Public Sub UnProgramaLaAbreConSuConexion()
         NuevoTicket("Para luis", "texto", Ana, {Luis})
         Using Conn As New MySqlConnection(Conexion)
             Conn.Open()
@@ -38,7 +38,7 @@ Public Class ListaTest
     End Sub
 
     <Fact>
-    Public Sub J9_VerCerradosYVerNuevos()
+    Public Sub VerCerradosYVerNuevos()
         NuevoTicket("Abierto", "texto", Ana, {Luis})
         NuevoTicket("Cerrado", "texto", Ana, {Luis}, "C")
         Dim Frm = Abrir(Ana)
@@ -54,7 +54,7 @@ Public Class ListaTest
     End Sub
 
     <Fact>
-    Public Sub J10_BuscarPorUnaPalabraDelTexto()
+    Public Sub BuscarPorUnaPalabraDelTexto()
         NuevoTicket("Equipo", "La impresora no imprime", Ana, {Luis})
         NuevoTicket("Red", "Sin internet", Luis, {Ana})
         NuevoTicket("Ajeno", "otra impresora", Juan, {Pedro})
@@ -67,7 +67,7 @@ Public Class ListaTest
     End Sub
 
     <Fact>
-    Public Sub J11_RefrescarMuestraUnTicketNuevo()
+    Public Sub RefrescarMuestraUnTicketNuevo()
         Dim Frm = Abrir(Ana)
         Assert.Empty(Titulos(Frm))
         NuevoTicket("Posterior", "texto", Luis, {Ana})

@@ -1,4 +1,4 @@
-''' <summary>Printing the selected tickets (J14, J15).</summary>
+''' <summary>Printing the selected tickets.</summary>
 Public Class ReportesTest
 
     Public Sub New()
@@ -6,7 +6,7 @@ Public Class ReportesTest
     End Sub
 
     <Fact>
-    Public Sub J14_ImprimirTicketsSeleccionados()
+    Public Sub ImprimirTicketsSeleccionados()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis, Juan})
         NuevoComentario(Id, "Reinicie el router", Luis)
         NuevoComentario(Id, "Sigue igual", Juan)
@@ -42,7 +42,7 @@ Public Class ReportesTest
     End Function
 
     <Fact>
-    Public Sub J15_NuevoReporteConYSinComentarios()
+    Public Sub NuevoReporteConYSinComentarios()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis, Juan})
         NuevoComentario(Id, "Reinicie el router", Luis)
         Ejecutar("UPDATE ticket_coment SET fechahora='2026-12-01 10:30:00'")

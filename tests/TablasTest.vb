@@ -1,4 +1,4 @@
-''' <summary>The table classes over dbTABLAS and the option lookup (J16, J17).</summary>
+''' <summary>The table classes over dbTABLAS and the option lookup.</summary>
 Public Class TablasTest
 
     Public Sub New()
@@ -7,7 +7,7 @@ Public Class TablasTest
     End Sub
 
     <Fact>
-    Public Sub J16_GetValorGuardaElDefectoYDespuesDevuelveLoGuardado()
+    Public Sub GetValorGuardaElDefectoYDespuesDevuelveLoGuardado()
         Assert.Equal("30", opciones.GetValor("Dias Tickets", 30))
         Assert.Equal({"30|Dias Tickets|1"}, Columna("SELECT CONCAT(valor, '|', descripcion, '|', acceso+0) FROM opciones"))
         Assert.Equal("30", opciones.GetValor("dias tickets", "60"))
@@ -16,7 +16,7 @@ Public Class TablasTest
     End Sub
 
     <Fact>
-    Public Sub J17_ComentarioNuevoGuardarLeerCambiarClonarYBorrar()
+    Public Sub ComentarioNuevoGuardarLeerCambiarClonarYBorrar()
         Dim Id = NuevoTicket("Red", "Sin internet", Ana, {Luis})
         Dim C As New ticket_coment
         Assert.Equal({"0", "", "01/01/1900 00:00:00"}, {C.id_coment.ToString, C.texto, C.fechahora.ToString("dd/MM/yyyy HH:mm:ss")})
@@ -42,7 +42,7 @@ Public Class TablasTest
     End Sub
 
     <Fact>
-    Public Sub J17_UsuarioYTicketsPorIds()
+    Public Sub UsuarioYTicketsPorIds()
         Dim U As New usuario With {.usuario = "marta", .id_suc = 1, .id_entidad = 1}
         Dim IdUsuario = U.Insert(ClsLogicaTicket.getConn)
         Dim Leido As New usuario
@@ -63,7 +63,7 @@ Public Class TablasTest
     End Sub
 
     <Fact>
-    Public Sub J17_LeerPorClaveYGuardarLaHoraDelTicket()
+    Public Sub LeerPorClaveYGuardarLaHoraDelTicket()
         NuevoTicket("Red", "Sin internet", Ana, {Luis})
         Dim Id = NuevoTicket("Toner", "Falta toner", Luis, {Ana, Juan})
         Dim T As New Clsticket With {.id_ticket = Id, .titulo = "Toner", .texto = "Falta toner", .id_usuario = Luis, .fechahora = New Date(2026, 12, 15, 10, 30, 0)}
